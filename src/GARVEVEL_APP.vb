@@ -642,7 +642,7 @@ Public Class GARVEVEL_APP
                     g_average_working = g_average_working + dt.Rows(i + 0).Item(2)
                 Next i
 
-                g_average_working = g_average_working / (g_burnout_position - g_start_position)
+                g_average_working = g_average_working / (g_burnout_position - g_start_position + 1)
 
                 'search inertial for apogee ------------------------ above 1g
                 g_apogee_position = 0
@@ -823,7 +823,7 @@ Public Class GARVEVEL_APP
                     Button_Open.Enabled = True
                     Button_Plot.Enabled = True
                     Button_Apply.Enabled = True
-                    Exit Sub
+                    Exit For
                 End If
 
                 ' PortDataReceived sets DataReceived to 1 after storing a row. DoEvents keeps the
@@ -1054,7 +1054,7 @@ Public Class GARVEVEL_APP
         ' there is captured too.
         MyGraphics.CopyFromScreen(Me.Location.X, Me.Location.Y, 0, 0, Me.Size, CopyPixelOperation.SourceCopy)
         ' Date parts are not zero-padded, giving names shaped Year_Month_Day_Hour_Minute_Second.
-        MyBMP.Save(System.IO.Directory.GetCurrentDirectory & "\" & "SMALL_ACCELEROMETER_" & Date.Now.Year & "_" & Date.Now.Month & "_" & Date.Now.Day & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+        MyBMP.Save(System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "SMALL_ACCELEROMETER_" & Date.Now.Year & "_" & Date.Now.Month & "_" & Date.Now.Day & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second & ".jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
         System.Diagnostics.Process.Start("explorer.exe", System.IO.Directory.GetCurrentDirectory)
     End Sub
 
