@@ -70,8 +70,9 @@ Public Module UI
                         Dim message = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                         seen.Add(dialog.Text & ": " & If(message Is Nothing, "", message.GetValue(dialog)))
                         Dim answer = pending.Dequeue()
-                        Dim fileName = dialog.Controls.OfType(Of ComboBox).FirstOrDefault()
-                        If fileName IsNot Nothing Then
+                        Dim nameLabel = dialog.Controls.OfType(Of Label).FirstOrDefault(Function(label) label.Text = "File name:")
+                        If nameLabel IsNot Nothing Then
+                            Dim fileName = dialog.Controls.OfType(Of ComboBox).OrderBy(Function(box) Math.Abs(box.Top - nameLabel.Top)).First()
                             fileName.Text = answer
                             answer = dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" Or b.Text = "Open").Text
                         End If
