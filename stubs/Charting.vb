@@ -174,14 +174,14 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Inherits ZedGraph.ZedGraphControl
         Implements ISupportInitialize
 
-        Private Shared ReadOnly Shown As New List(Of Chart)
+        Private Shared ReadOnly Made As New List(Of Chart)
 
         Public ReadOnly Property ChartAreas As New NamedElementCollection(Of ChartArea)
         Public ReadOnly Property Legends As New NamedElementCollection(Of Legend)
         Public ReadOnly Property Series As New NamedElementCollection(Of Series)
 
         Public Sub New()
-            Shown.Add(Me)
+            Made.Add(Me)
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -192,13 +192,13 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Sub
 
         Friend Shared Sub Redraw()
-            For Each item In Shown
+            For Each item In Made
                 item.Invalidate()
             Next
         End Sub
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-            Shown.Remove(Me)
+            Made.Remove(Me)
             MyBase.Dispose(disposing)
         End Sub
 
