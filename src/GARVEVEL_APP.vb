@@ -175,6 +175,8 @@ Public Class GARVEVEL_APP
     Public Sub OnRead(ByVal pHandle1 As Integer)
         If hidRead(pHandle1, BufferIn(0)) Then
             PassBuffer()
+        Else
+            Exit Sub
         End If
         ' apply_button is 1 only while a REAL TIME run or a download is active, so other reports
         ' are not parsed.
@@ -812,6 +814,11 @@ Public Class GARVEVEL_APP
                 BufferOut(0) = &H0
                 BufferOut(1) = &H2
                 hidWriteEx(VendorID1, ProductID1, BufferOut(0))
+                ' PortDataReceived sets DataReceived to 1 after storing a row. DoEvents keeps the
+                ' form processing events while this loop waits.
+                Do Until DataReceived = 1
+                    Application.DoEvents()
+                Loop
                 'Progress bar
                 ProgressCounter = ProgressCounter + 1
                 If ProgressCounter = 8160 Then
@@ -825,12 +832,6 @@ Public Class GARVEVEL_APP
                     Button_Apply.Enabled = True
                     Exit For
                 End If
-
-                ' PortDataReceived sets DataReceived to 1 after storing a row. DoEvents keeps the
-                ' form processing events while this loop waits.
-                Do Until DataReceived = 1
-                    Application.DoEvents()
-                Loop
 
                 ' 8160 requests map onto 0 to 100 by dividing by 81, and values past 100 are held
                 ' at 100. Example: request 4050 shows 50.
@@ -995,7 +996,7 @@ Public Class GARVEVEL_APP
     ''' </summary>
     Private Sub Button_Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Open.Click
         Dim strpath As String
-        Dim var As StreamReader
+        Dim var As StreamReader = Nothing
         'open text file
         If TextBox_Input.Text <> "" Or TextBox_Output.Text <> "" Then
             If MsgBox("INPUT AND/OR OUTPUT NOT EMPTY", vbExclamation, "MESSAGE") = MsgBoxResult.Ok Then
@@ -1043,6 +1044,7 @@ Public Class GARVEVEL_APP
             End If
         Catch ex As Exception
             ' A line that fails to parse ends the load, and the rows read before it stay in dt.
+            If var IsNot Nothing Then var.Close()
             MsgBox("CAN NOT OPEN THE FILE." & vbCrLf & vbCrLf & vbCrLf & ex.Message, , "ERROR")
         End Try
     End Sub
@@ -1055,6 +1057,8 @@ Public Class GARVEVEL_APP
         MyGraphics.CopyFromScreen(Me.Location.X, Me.Location.Y, 0, 0, Me.Size, CopyPixelOperation.SourceCopy)
         ' Date parts are not zero-padded, giving names shaped Year_Month_Day_Hour_Minute_Second.
         MyBMP.Save(System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "SMALL_ACCELEROMETER_" & Date.Now.Year & "_" & Date.Now.Month & "_" & Date.Now.Day & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second & ".jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
+        MyGraphics.Dispose()
+        MyBMP.Dispose()
         System.Diagnostics.Process.Start("explorer.exe", System.IO.Directory.GetCurrentDirectory)
     End Sub
 
