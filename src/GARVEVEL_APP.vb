@@ -80,7 +80,7 @@ Public Class GARVEVEL_APP
     Dim CH2_live_y_max_abs As Double
     Dim CH2_live_y_min_abs As Double
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub GARVEVEL_APP_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'only one instance
         objMutex = New Mutex(False, "MyApplicationName")
         ' WaitOne(0) returns at once. The mutex stays in a field for the life of the form, so a
@@ -144,7 +144,7 @@ Public Class GARVEVEL_APP
         End Try
     End Sub
 
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub GARVEVEL_APP_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         HIDDLLInterface.DisconnectFromHID()
     End Sub
 
@@ -940,7 +940,7 @@ Public Class GARVEVEL_APP
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Save.Click
+    Private Sub Button_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Save.Click
         SaveString = "'*****************************************************************************" & vbCrLf & _
         "'**************************** GARVEVEL APP v.1.00 ***************************" & vbCrLf & _
         "'                                                                           **" & vbCrLf & _
