@@ -996,7 +996,7 @@ Public Class GARVEVEL_APP
     ''' </summary>
     Private Sub Button_Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Open.Click
         Dim strpath As String
-        Dim var As StreamReader = Nothing
+        Dim reader As StreamReader = Nothing
         'open text file
         If TextBox_Input.Text <> "" Or TextBox_Output.Text <> "" Then
             If MsgBox("INPUT AND/OR OUTPUT NOT EMPTY", vbExclamation, "MESSAGE") = MsgBoxResult.Ok Then
@@ -1015,7 +1015,7 @@ Public Class GARVEVEL_APP
                 RadioButton_Real_Time.Checked = False
                 RadioButton_Off_Line.Checked = True
                 strpath = OpenFileDialog1.FileName
-                var = New StreamReader(strpath)
+                reader = New StreamReader(strpath)
                 ' The seed starts with an apostrophe, so the first pass only reads a line. The
                 ' loop ends at the first empty line or at end of file, because ReadLine's Nothing
                 ' compares equal to "".
@@ -1034,17 +1034,17 @@ Public Class GARVEVEL_APP
                         line = CH(0) & ";" & CH(1) & ";" & vbCrLf
                         TempBuffer = System.Text.Encoding.ASCII.GetBytes(line)
                         PortDataReceived()
-                        line = var.ReadLine
+                        line = reader.ReadLine
                     Else
-                        line = var.ReadLine
+                        line = reader.ReadLine
                     End If
 
                 Loop
-                var.Close()
+                reader.Close()
             End If
         Catch ex As Exception
             ' A line that fails to parse ends the load, and the rows read before it stay in dt.
-            If var IsNot Nothing Then var.Close()
+            If reader IsNot Nothing Then reader.Close()
             MsgBox("CAN NOT OPEN THE FILE." & vbCrLf & vbCrLf & vbCrLf & ex.Message, , "ERROR")
         End Try
     End Sub
