@@ -17,11 +17,11 @@ Public Class GARVEVEL_APP
     ''' Index 0 is the report byte; the device text starts at index 1. A VB array declared (64)
     ''' holds 65 elements.
     ''' </summary>
-    Dim BufferIn(64) As Byte
+    Dim BufferIn(BufferInSize) As Byte
     ''' <summary>
     ''' Byte 0 is always set to 0 and byte 1 carries the command before each hidWriteEx.
     ''' </summary>
-    Dim BufferOut(64) As Byte
+    Dim BufferOut(BufferOutSize) As Byte
 
     'plot datagrid----------
     Dim dt_ch2 As New DataTable
@@ -38,7 +38,7 @@ Public Class GARVEVEL_APP
     ''' Holds one report's text bytes. Button_Open_Click also fills it with file lines so they
     ''' follow the same path as device data.
     ''' </summary>
-    Dim TempBuffer(64) As Byte
+    Dim TempBuffer(BufferInSize) As Byte
     Dim i As Integer
     Dim CH(5) As String
     Dim StringSeparators As String() = {";"}
