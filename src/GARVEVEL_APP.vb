@@ -640,7 +640,6 @@ Public Class GARVEVEL_APP
                 g_average_working = 0
                 ' The sum covers launch to burnout inclusive.
                 For i As Integer = g_start_position To g_burnout_position
-                    y1 = dt.Rows(i + 0).Item(2)
                     g_average_working = g_average_working + dt.Rows(i + 0).Item(2)
                 Next i
 
